@@ -1,0 +1,11 @@
+Partial Class ThreeDLine
+    Inherits System.Windows.Forms.UserControl
+
+    Private Sub InitializeComponent()
+        'ThreeDLine
+        Me.Name = "ThreeDLine"
+        Me.Size = New System.Drawing.Size(150, 16)
+
+    End Sub
+
+End Class
