@@ -57,7 +57,7 @@ Friend Class ThreeDLine
         Dim sf As System.Drawing.StringFormat = System.Drawing.StringFormat.GenericTypographic
         Dim rectf As New RectangleF(0, 0, Me.Width, Me.Height)
         Dim size As SizeF
-        size = g.MeasureString(Text, font, Width)
+        size = g.MeasureString(Text, font)
         g.DrawString(Text, font, brush, 0, 0, sf)
         Dim s As Point
         ' When the text plus spacing reaches the control width, no line is drawn, so a long
@@ -75,6 +75,7 @@ Friend Class ThreeDLine
 #End Region
     Public Sub New()
         MyBase.New()
+        InitializeComponent()
 
         SetStyle(ControlStyles.DoubleBuffer, True)
         SetStyle(ControlStyles.SupportsTransparentBackColor, True)
