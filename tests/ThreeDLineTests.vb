@@ -27,6 +27,7 @@ Public Class ThreeDLineTests
     Public Sub CaptionThenLineToTheRightEdgeAtMidTextHeight()
         Dim bmp = Paint()
         Assert.Equal(New Size(150, 16), line.Size)
+        ' The caption's ink, then the line from its end at mid height, and nothing above it.
         Assert.False(Row(bmp, mid + 1, 0, textEnd - 1, False))
         Assert.True(Row(bmp, mid, textEnd, line.Width - 2, True))
         Assert.True(Row(bmp, mid - 1, textEnd, line.Width - 1, False))
