@@ -59,6 +59,8 @@ Friend Class ThreeDLine
         Dim size As SizeF
         size = g.MeasureString(Text, font)
         g.DrawString(Text, font, brush, 0, 0, sf)
+        brush.Dispose()
+        sf.Dispose()
         Dim s As Point
         ' When the text plus spacing reaches the control width, no line is drawn, so a long
         ' caption shows no line.
@@ -71,6 +73,7 @@ Friend Class ThreeDLine
             ' s.Y.
             ControlPaint.DrawBorder3D(g, s.X, s.Y, Width - s.X, 5, m_borderStyle, Border3DSide.Top)
         End If
+        MyBase.OnPaint(e)
     End Sub
 #End Region
     Public Sub New()
