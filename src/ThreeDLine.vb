@@ -55,7 +55,6 @@ Friend Class ThreeDLine
         Dim font As Font = Me.Font
         Dim brush As New SolidBrush(ForeColor)
         Dim sf As System.Drawing.StringFormat = System.Drawing.StringFormat.GenericTypographic
-        Dim rectf As New RectangleF(0, 0, Me.Width, Me.Height)
         Dim size As SizeF
         size = g.MeasureString(Text, font)
         g.DrawString(Text, font, brush, 0, 0, sf)
