@@ -18,7 +18,7 @@ Friend Class ThreeDLine
         End Set
     End Property
 
-    'The line style 3D style based on the
+    'The 3D style of the line
     <System.ComponentModel.Category("Appearance")> _
     Public Property LineStyle() As Border3DStyle
         Get
@@ -50,7 +50,7 @@ Friend Class ThreeDLine
 #Region " Methods "
     'Draw the line
     Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
-        'The text backgound and foreground color follow the control settings.
+        'The text background and foreground color follow the control settings.
         Dim g As Graphics = e.Graphics
         Dim font As Font = Me.Font
         Dim brush As New SolidBrush(ForeColor)
