@@ -3,7 +3,7 @@ Friend Class ThreeDLine
 
 #Region " Members "
     Private m_iSpacing As Integer
-    Private m_borderStyle As Border3DStyle = Border3DStyle.Etched
+    Private m_lineStyle As Border3DStyle = Border3DStyle.Etched
 #End Region
 
 #Region " Properties "
@@ -22,11 +22,11 @@ Friend Class ThreeDLine
     <System.ComponentModel.Category("Appearance")> _
     Public Property LineStyle() As Border3DStyle
         Get
-            Return m_borderStyle
+            Return m_lineStyle
         End Get
         Set(ByVal Value As Border3DStyle)
-            If Value <> m_borderStyle Then
-                m_borderStyle = Value
+            If Value <> m_lineStyle Then
+                m_lineStyle = Value
                 Invalidate()
             End If
         End Set
@@ -70,7 +70,7 @@ Friend Class ThreeDLine
             s.Y = CInt(size.Height \ 2)
             ' Only the top edge is drawn, so the line runs from s.X to the right edge at height
             ' s.Y.
-            ControlPaint.DrawBorder3D(g, s.X, s.Y, Width - s.X, 5, m_borderStyle, Border3DSide.Top)
+            ControlPaint.DrawBorder3D(g, s.X, s.Y, Width - s.X, 5, m_lineStyle, Border3DSide.Top)
         End If
         MyBase.OnPaint(e)
     End Sub
